@@ -46,7 +46,7 @@ Public Class LicKey
     End Function
 
     Function ValidateDate()
-        Dim dtCreated As Date = IO.File.GetCreationTime(Process.GetCurrentProcess.MainModule.FileName)
+        Dim dtCreated As Date = IO.File.GetCreationTime(System.Reflection.Assembly.GetEntryAssembly().Location)
 
         If (dtCreated < (Now.Subtract(TimeSpan.FromDays(31)))) Then
             Return -1
