@@ -479,7 +479,7 @@ Public Class ImageBursting
         Dim sWriteLog As IO.StreamWriter, szLogFullPath As String, szLogString As String
 
         'Grab the physical path from where this routine is executing.
-        szLogFullPath = Path.GetDirectoryName(System.Diagnostics.Process.GetCurrentProcess().MainModule.FileName)
+        szLogFullPath = AppDomain.CurrentDomain.BaseDirectory
         ' The log sits beside the running executable, not in the working directory.
         sWriteLog = IO.File.AppendText(szLogFullPath & "\" & "BELMEZAErrors.log")
 
