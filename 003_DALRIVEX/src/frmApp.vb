@@ -259,8 +259,8 @@ Public Class frmApp
         'Check to see if the registration is valid
 
         Dim oLic As New LicKey
-        ' The licence file is looked up next to the running executable.
-        szPath = Path.GetDirectoryName(System.Diagnostics.Process.GetCurrentProcess.MainModule.FileName) & "\tnj.lic"
+        ' The licence file is looked up in the program's folder.
+        szPath = Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, "tnj.lic")
         ' A nonzero key result takes the evaluation path. A nonzero date result then means the
         ' evaluation has expired and Start is disabled.
         If oLic.ValidateKey(szPath) <> 0 Then
@@ -296,6 +296,9 @@ Public Class frmApp
         chkCopy.Checked = NinjaSettings.CopyNoBreak
         ' Unchecking chkPrefix here also clears txtSPrefix through chkPrefix_CheckedChanged.
         chkPrefix.Checked = NinjaSettings.BreakOnPrefix
+        txtSPrefix.Text = NinjaSettings.Prefix
+        chkBCDelete.Checked = NinjaSettings.DeleteBC
+        chkBlankDelete.Checked = NinjaSettings.DeleteBlank
         tbBlank.Value = NinjaSettings.BlankPercentage
         ' Setting either radio button runs its CheckedChanged handler, which enables or disables
         ' the prefix and page-delete controls.
