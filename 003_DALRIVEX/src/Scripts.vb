@@ -50,11 +50,12 @@ Public Class Scripts
                 End If
                 SettingsItem.Script = txtName.Text.Trim
                 Settings.Add(SettingsItem)
-                Settings.SerializeSettings(System.AppDomain.CurrentDomain.BaseDirectory)
             Case 3
                 Settings.Remove(lstScripts.Text)
-                Settings.SerializeSettings(System.AppDomain.CurrentDomain.BaseDirectory)
         End Select
+        If FormType <> 1 Then
+            Settings.SerializeSettings(System.AppDomain.CurrentDomain.BaseDirectory)
+        End If
         FormCanceled = False
         Me.Close()
     End Sub
