@@ -76,7 +76,8 @@ Public Class ImageBursting
 
     End Sub
     ''' <summary>
-    ''' Splits at blank pages, which are never written. Returns -1 when the file cannot be opened.
+    ''' Splits at blank pages, which are never written. Returns -1 when the file cannot be opened,
+    ''' otherwise the result of the last SaveTiff; a failed save stops the remaining pages.
     ''' </summary>
     Public Function BPSeparateTiff(ByVal szFile As String, ByVal oSettings As TNJSettings)
 
@@ -84,7 +85,7 @@ Public Class ImageBursting
         Dim aIC As ImageCollection
         Dim oImage As AtalaImage
         Dim bWriteOnNextBP As Boolean
-        Dim iPage, iPageCount, iFileCount As Integer
+        Dim iPage, iPageCount, iFileCount, iResult As Integer
 
 
         sImage = LoadImage(szFile)
@@ -102,13 +103,18 @@ Public Class ImageBursting
         bWriteOnNextBP = False
 
         For iPageIndex As Integer = 0 To iPageCount - 1
-            oImage = GetPageFromStream(sImage, iPageIndex)
+            Try
+                oImage = GetPageFromStream(sImage, iPageIndex)
+            Catch
+                sImage.Close()
+                Throw
+            End Try
             If oImage IsNot Nothing Then
                 If oSettings.RotatePages Then
                     Try
                         oImage = RotatePage(oImage, oSettings.Rotation)
                     Catch ex As Exception
-                        WriteError("Error: 225" & vbTab & "Can not rotate page " & iPageCount & " in stream.")
+                        WriteError("Error: 225" & vbTab & "Can not rotate page " & iPageIndex & " in stream.")
                     End Try
                 End If
                 If IsBlankPage(oImage, oSettings.BlankPercent) Then
@@ -117,9 +123,12 @@ Public Class ImageBursting
                     If iPage > 0 Then
                         iFileCount = iFileCount + 1
                         iPage = 0
-                        SaveTiff(aIC, szFile, oSettings.TargetPath, "_" + iFileCount.ToString, oSettings.OverwriteTarget)
+                        iResult = SaveTiff(aIC, szFile, oSettings.TargetPath, "_" + iFileCount.ToString, oSettings.OverwriteTarget)
                         aIC.Clear()
                         bWriteOnNextBP = True
+                        If iResult <> 0 Then
+                            Exit For
+                        End If
                     End If
                 Else
                     If iPage >= 0 Then
@@ -137,13 +146,15 @@ Public Class ImageBursting
         If (bWriteOnNextBP) Or (oSettings.CopyWithoutBreak) Then
             If aIC.Count > 0 Then
                 iFileCount = iFileCount + 1
-                SaveTiff(aIC, szFile, oSettings.TargetPath, "_" + iFileCount.ToString, oSettings.OverwriteTarget)
+                iResult = SaveTiff(aIC, szFile, oSettings.TargetPath, "_" + iFileCount.ToString, oSettings.OverwriteTarget)
             End If
         End If
 
 
         ' Pages are read from this stream one at a time, so it stays open until the loop ends.
         sImage.Close()
+
+        Return iResult
 
     End Function
 
@@ -247,16 +258,21 @@ Public Class ImageBursting
         ' for each page
         ' Rotate.
 
-        For iPage = 0 To iFrameCount - 1
-            sImage.Seek(0, SeekOrigin.Begin)
-            Dim oImage As AtalaImage = tiffDecoder.Read(sImage, iPage, Nothing)
-            Dim ob As RotateCommand = New RotateCommand
-            ob.Angle = dDegrees
-            oImage = ob.ApplyToImage(oImage)
+        Try
+            For iPage = 0 To iFrameCount - 1
+                sImage.Seek(0, SeekOrigin.Begin)
+                Dim oImage As AtalaImage = tiffDecoder.Read(sImage, iPage, Nothing)
+                Dim ob As RotateCommand = New RotateCommand
+                ob.Angle = dDegrees
+                oImage = ob.ApplyToImage(oImage)
 
 
-            aIC.Add(oImage)
-        Next
+                aIC.Add(oImage)
+            Next
+        Catch
+            sImage.Close()
+            Throw
+        End Try
 
         ' The source is closed before saving, since the output path equals the source path when
         ' szTarget is the source folder.
@@ -321,6 +337,7 @@ Public Class ImageBursting
                 oImage = tiffDecoder.Read(sImage, iPage, Nothing)
             Catch ex As Exception
                 WriteError(ex.Message)
+                sImage.Close()
                 Return -1
             End Try
 
@@ -334,7 +351,7 @@ Public Class ImageBursting
                 Try
                     oImage = RotatePage(oImage, oSettings.Rotation)
                 Catch ex As Exception
-                    WriteError("Error: 225" & vbTab & "Can not rotate page " & iFrameCount & " in stream.")
+                    WriteError("Error: 225" & vbTab & "Can not rotate page " & iPage & " in stream.")
                 End Try
             End If
             oReader = New BarReader(oImage)

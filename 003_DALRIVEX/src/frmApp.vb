@@ -113,8 +113,11 @@ Public Class frmApp
         'get the tiff files in the source directory
         aFiles = Directory.GetFiles(txtSource.Text, "*.tif")
         For Each szFile In aFiles
-            lblFile.Text = szFile
-            Me.Refresh()
+            ' Controls are changed on the form's own thread.
+            Me.Invoke(Sub()
+                          lblFile.Text = szFile
+                          Me.Refresh()
+                      End Sub)
             'separate the document
             If rbBC39.Checked Then
                 Try
@@ -125,7 +128,12 @@ Public Class frmApp
                 End Try
             Else
                 If rbBlank.Checked Then
-                    iReturn = oBursting.BPSeparateTiff(szFile, proSettings)
+                    Try
+                        iReturn = oBursting.BPSeparateTiff(szFile, proSettings)
+                    Catch ex As Exception
+                        MsgBox(ex.Message)
+                        iReturn = -1
+                    End Try
                 End If
             End If
 
@@ -140,9 +148,11 @@ Public Class frmApp
                 End Try
             End If
         Next
-        pProcess.Visible = False
-        cmdOK.Enabled = True
-        cmdExit.Enabled = True
+        Me.Invoke(Sub()
+                      pProcess.Visible = False
+                      cmdOK.Enabled = True
+                      cmdExit.Enabled = True
+                  End Sub)
     End Sub
 
     ''' <summary>
