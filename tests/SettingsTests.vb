@@ -5,7 +5,7 @@ Imports Xunit
 Public Class SettingsTests
     <Fact>
     Public Sub SerializeSettings_ThenDeserialize_GivesScriptsAndInterval()
-        Dim szFolder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim szFolder As String = NewFolder()
         Dim oItems As New ITEMS
         oItems.INTERVAL = 15
         oItems.Add(New TIFFITEM With {.Script = "Invoices", .Source = "/in", .Target = "/out", .Prefix = "INV",
