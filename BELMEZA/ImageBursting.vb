@@ -34,13 +34,13 @@ Public Class ImageBursting
     ''' Example: bins 9000 and 1000 with 0.2 give a limit of 2000, so the page is blank. Any
     ''' exception returns False, so the page is kept.
     ''' </summary>
-    Private Overloads Function IsBlankPage(ByVal e As AtalaImage, ByVal iPercentage As Single) As Boolean
+    Private Overloads Function IsBlankPage(ByVal oImage As AtalaImage, ByVal iPercentage As Single) As Boolean
         Dim ip As Histogram
         Dim ah As Integer()
         Dim ic As Single
 
         Try
-            ip = New Histogram(e)
+            ip = New Histogram(oImage)
 
             ah = ip.GetDocumentHistogram()
 
@@ -62,14 +62,14 @@ Public Class ImageBursting
     ''' <summary>
     ''' RotateCommand returns a new image, so callers must use the returned one.
     ''' </summary>
-    Private Function RotatePage(ByVal e As AtalaImage, ByVal dDegrees As Double)
-        Dim [oR] As RotateCommand
+    Private Function RotatePage(ByVal oImage As AtalaImage, ByVal dDegrees As Double)
+        Dim oRotate As RotateCommand
 
-        [oR] = New RotateCommand
-        [oR].Angle = dDegrees
-        e = [oR].ApplyToImage(e)
+        oRotate = New RotateCommand
+        oRotate.Angle = dDegrees
+        oImage = oRotate.ApplyToImage(oImage)
 
-        Return e
+        Return oImage
 
     End Function
     Public Sub ProcessImage(ByVal szfile As String, ByVal osettings As String)
@@ -165,7 +165,7 @@ Public Class ImageBursting
     ''' </summary>
     Private Function GetPageFromStream(ByVal Stream As System.IO.Stream, ByVal Page As Integer)
         Dim tiffDecoder As New Codec.TiffDecoder
-        Dim oImage As New AtalaImage
+        Dim oImage As AtalaImage
 
         Stream.Seek(0, SeekOrigin.Begin)
         oImage = tiffDecoder.Read(Stream, Page, Nothing)
@@ -183,8 +183,6 @@ Public Class ImageBursting
     ''' Returns an open FileStream or Nothing; the caller must close it.
     ''' </summary>
     Private Function LoadImage(ByVal szFile As String)
-
-        Dim iColor As Integer = 0, bIncludeColor As Boolean = True
 
         Try
             Return System.IO.File.OpenRead(szFile)
@@ -233,7 +231,7 @@ Public Class ImageBursting
         Dim tiffDecoder As New Codec.TiffDecoder
         Dim iFrameCount As Integer
         Dim iPage As Integer = 0, oinfo As Codec.ImageInfo
-        Dim sImage As System.IO.FileStream, bOverwrite As Boolean = True
+        Dim sImage As System.IO.FileStream
         Dim aIC As New ImageCollection
 
         'Read Source Image
@@ -296,7 +294,7 @@ Public Class ImageBursting
         Dim oBarcodes() As BarCode, oBC As BarCode
         Dim iFrameCount, iFileNumber As Integer
         Dim iPage As Integer = 0, iResult As Integer, oinfo As Codec.ImageInfo
-        Dim sImage As FileStream = Nothing, bOverwrite As Boolean = True
+        Dim sImage As FileStream = Nothing
         Dim aIC As New ImageCollection
         Dim oRO As ReadOpts = New ReadOpts
 

@@ -22,9 +22,6 @@ Namespace Atalasoft.Imaging
         Friend Height As Integer
         Friend Pixels As Byte()
 
-        Public Sub New()
-        End Sub
-
         Friend Sub New(ByVal iWidth As Integer, ByVal iHeight As Integer)
             Width = iWidth
             Height = iHeight
