@@ -77,10 +77,6 @@ Public Class frmApp
     ''' Runs on ProcThread and splits each TIFF in the source folder with the current form settings.
     ''' </summary>
     Private Sub ImageProcess()
-        Dim sPrefix As String
-        If chkPrefix.Checked Then
-            sPrefix = "IBS"
-        End If
         'variables
         Dim oBursting As BELMEZA.ImageBursting
         Dim proSettings As BELMEZA.ImageBursting.TNJSettings
@@ -179,7 +175,7 @@ Public Class frmApp
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        If ProcThread Is Nothing = False Then
+        If ProcThread IsNot Nothing Then
             ProcThread.Abort()
         End If
         cmdOK.Enabled = True
@@ -212,7 +208,6 @@ Public Class frmApp
             Exit Sub
         End If
         'get the settings
-        NinjaSettings = New TIFFITEM
         NinjaSettings = GetSettings()
         Dim frmScripts As New Scripts
         frmScripts.SettingsItem = NinjaSettings
